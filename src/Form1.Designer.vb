@@ -137,7 +137,7 @@ Partial Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.MenuSetup, Me.MenuMeasure, Me.MCUToolStripMenuItem, Me.MenuDelete, Me.MenuAlarm, Me.MenuCorrect, Me.mnuAbout, Me.MenuHelp})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.MenuSetup, Me.MenuMeasure, Me.MCUToolStripMenuItem, Me.MenuDelete, Me.MenuAlarm, Me.MenuCorrect, Me.MenuChart, Me.mnuAbout, Me.MenuHelp})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1008, 26)

@@ -343,8 +343,8 @@ Public Class Form1
         ToolStripProgressBar1.Value = 0
     End Sub
 
-    Private Function sDateTime(ByVal iDate As Integer) 'for ListR1()
-        ' Dividing an Integer with / gives a Double, which is rounded back into the Integer. HHmm
+    Private Function sDateTime(ByVal iDate As Long) 'for ListR1()
+        ' Dividing a Long with / gives a Double, which is rounded back into the Long. HHmm
         ' is at most 2359, so the fraction stays below .5 and the result is the yyMMdd part. For
         ' example, 1701311530 gives "17/01/31;15:30".
         Dim idate2 As Integer = iDate Mod 10000  '0000-2359

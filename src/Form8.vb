@@ -1,0 +1,16 @@
+Public Class Form8
+
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        ' The grid's Ar and Lq columns are the ADC offsets of each device, as MenuCorrect_Click
+        ' fills them.
+        For i = 0 To rs232.iDevice - 1
+            rs232.ADC_Offset(i, 0) = DataGridView1.Rows(i).Cells(1).Value
+            rs232.ADC_Offset(i, 1) = DataGridView1.Rows(i).Cells(2).Value
+        Next
+        Dim FreeFileNo As Integer = FreeFile()
+        FileOpen(FreeFileNo, "TDSrs232.bin", OpenMode.Random, , , Len(rs232))
+        FilePut(FreeFileNo, rs232, 1)
+        FileClose(FreeFileNo)
+        Me.Close()
+    End Sub
+End Class
