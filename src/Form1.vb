@@ -104,6 +104,8 @@ Public Class Form1
 
             FileGet(iFile, Data, 1)
             FileClose(iFile)
+            Data.PathSlip = Trim(Data.PathSlip)
+            Data.PathMeas = Trim(Data.PathMeas)
             txtSlip.MaxLength = (1024 * Data.Length) + 1000
         End If
 
