@@ -37,7 +37,7 @@ Partial Class Form5
         '
         Me.lblMail.Location = New System.Drawing.Point(5, 8)
         Me.lblMail.Name = "lblMail"
-        Me.lblMail.Size = New System.Drawing.Size(60, 120)
+        Me.lblMail.Size = New System.Drawing.Size(60, 130)
         Me.lblMail.Text = "To" & vbCrLf & vbCrLf & "From" & vbCrLf & vbCrLf & "SMTP" & vbCrLf & vbCrLf & "Password" & vbCrLf & vbCrLf & "Port"
         '
         'txtTo
@@ -49,21 +49,21 @@ Partial Class Form5
         '
         'txtFrom
         '
-        Me.txtFrom.Location = New System.Drawing.Point(70, 30)
+        Me.txtFrom.Location = New System.Drawing.Point(70, 33)
         Me.txtFrom.Name = "txtFrom"
         Me.txtFrom.Size = New System.Drawing.Size(200, 19)
         Me.txtFrom.TabIndex = 1
         '
         'txtSMTP
         '
-        Me.txtSMTP.Location = New System.Drawing.Point(70, 55)
+        Me.txtSMTP.Location = New System.Drawing.Point(70, 61)
         Me.txtSMTP.Name = "txtSMTP"
         Me.txtSMTP.Size = New System.Drawing.Size(200, 19)
         Me.txtSMTP.TabIndex = 2
         '
         'mtxPSW
         '
-        Me.mtxPSW.Location = New System.Drawing.Point(70, 80)
+        Me.mtxPSW.Location = New System.Drawing.Point(70, 89)
         Me.mtxPSW.Name = "mtxPSW"
         Me.mtxPSW.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.mtxPSW.Size = New System.Drawing.Size(200, 19)
@@ -71,14 +71,14 @@ Partial Class Form5
         '
         'mtxPort
         '
-        Me.mtxPort.Location = New System.Drawing.Point(70, 105)
+        Me.mtxPort.Location = New System.Drawing.Point(70, 117)
         Me.mtxPort.Name = "mtxPort"
         Me.mtxPort.Size = New System.Drawing.Size(60, 19)
         Me.mtxPort.TabIndex = 4
         '
         'txtLimit
         '
-        Me.txtLimit.Location = New System.Drawing.Point(5, 135)
+        Me.txtLimit.Location = New System.Drawing.Point(5, 145)
         Me.txtLimit.Multiline = True
         Me.txtLimit.Name = "txtLimit"
         Me.txtLimit.ReadOnly = True
@@ -88,7 +88,7 @@ Partial Class Form5
         '
         'DataGridView1
         '
-        Me.DataGridView1.Location = New System.Drawing.Point(150, 135)
+        Me.DataGridView1.Location = New System.Drawing.Point(150, 145)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.Size = New System.Drawing.Size(300, 120)
         Me.DataGridView1.TabIndex = 6
@@ -122,7 +122,7 @@ Partial Class Form5
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-        Me.ClientSize = New System.Drawing.Size(455, 260)
+        Me.ClientSize = New System.Drawing.Size(455, 270)
         Me.Controls.Add(Me.cmdSave)
         Me.Controls.Add(Me.cmdReset)
         Me.Controls.Add(Me.lblRs232Limit)
