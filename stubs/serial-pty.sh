@@ -21,7 +21,7 @@ shim=/tmp/slip21-ptyshim.so
 case $cmd in
 start)
     [ -f "$shim" ] || gcc -shared -fPIC -O2 -o "$shim" "$here/ptyshim.c" -ldl
-    socat pty,raw,echo=0,link="$port" pty,raw,echo=0,link="$dev" &
+    socat pty,raw,echo=0,link="$port" pty,raw,echo=0,link="$dev" > /dev/null 2>&1 &
     echo $! > "$dev.pid"
     for _ in $(seq 50); do [ -e "$port" ] && [ -e "$dev" ] && break; sleep 0.1; done
     echo "port $port ready; start the program with LD_PRELOAD=$shim"
