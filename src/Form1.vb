@@ -1084,6 +1084,7 @@ Public Class Form1
 
         FileOpen(1, "test.dat", OpenMode.Random, OpenAccess.ReadWrite, OpenShare.Shared)
         MsgBox("test")
+        FileClose(1)
         Dim msg As String
         Dim style As MsgBoxStyle
 

@@ -22,9 +22,7 @@ Module Helpers
     ''' <summary>Closes every window and starts the main window again in the same folder.</summary>
     Public Sub Restart()
         ' Mono's finalizer of a ToolStripControlHost that was not disposed fails at exit.
-        For Each main In Application.OpenForms.OfType(Of Form1)().ToList()
-            main.ToolStripProgressBar1.Dispose()
-        Next
+        If lastMain IsNot Nothing Then lastMain.ToolStripProgressBar1.Dispose()
         Form1 = Nothing : Form2 = Nothing : Form3 = Nothing : Form4 = Nothing : Form5 = Nothing
         Form6 = Nothing : Form7 = Nothing : Form8 = Nothing : Form9 = Nothing : frmMath1011 = Nothing
         Data = New SETTING
@@ -34,7 +32,30 @@ Module Helpers
         wRecordMax = 0
         Form1.Show()
         Application.DoEvents()
+        lastMain = Form1
     End Sub
+
+    Private lastMain As Form1
+
+    Public ReadOnly StubsDir As String = IO.Path.GetFullPath(IO.Path.Combine(
+        IO.Path.GetDirectoryName(GetType(Helpers).Assembly.Location), "..", "..", "..", "..", "stubs"))
+
+    ''' <summary>How many mails the SMTP stand-in has printed that hold the text.</summary>
+    Public Function Mails(ByVal sText As String) As Integer
+        Dim sLog As String = IO.File.ReadAllText(Environment.GetEnvironmentVariable("SLIP21_SMTP_LOG"))
+        Return sLog.Split({"body: "}, StringSplitOptions.None).Skip(1).Count(Function(m) m.Contains(sText))
+    End Function
+
+    ''' <summary>Points the alarm mail at the SMTP stand-in.</summary>
+    Public Sub MailToStandIn()
+        Data.sSMTP = "localhost"
+        Data.iPort = CInt(Environment.GetEnvironmentVariable("SLIP21_SMTP_PORT"))
+    End Sub
+
+    Public Function XBeeRows() As Integer()
+        Dim field = GetType(Form1).GetField("XBeeMR", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return CType(field.GetValue(Form1), Integer(,)).Cast(Of Integer)().ToArray()
+    End Function
 
     Public Function CallPrivate(ByVal target As Object, ByVal sName As String, ByVal ParamArray args() As Object) As Object
         Dim method = target.GetType().GetMethod(sName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)

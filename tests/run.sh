@@ -17,6 +17,7 @@ for _ in $(seq 100); do grep -q "SMTP stand-in on" "$SLIP21_SMTP_LOG" && break; 
 runner=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 out=$(mktemp)
 rc=0
+set -o pipefail
 MONO_IOMAP=all xvfb-run -a env LD_PRELOAD=/tmp/slip21-ptyshim.so \
     mono "$runner" tests/bin/Debug/net48/Slip21Tests.dll -parallel none -noappdomain 2>&1 | tee "$out" || rc=$?
 read -r total failed < <(sed -n 's/.*Total: \([0-9]*\), Errors: [0-9]*, Failed: \([0-9]*\).*/\1 \2/p' "$out")
