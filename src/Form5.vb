@@ -25,10 +25,7 @@ Public Class Form5
             rs232.fLq(i, 0) = DataGridView1.Rows(i).Cells(3).Value
             rs232.fLq(i, 1) = DataGridView1.Rows(i).Cells(4).Value
         Next
-        FreeFileNo = FreeFile()
-        FileOpen(FreeFileNo, "TDSrs232.bin", OpenMode.Random, , , Len(rs232))
-        FilePut(FreeFileNo, rs232, 1)
-        FileClose(FreeFileNo)
+        SaveRs232()
         Me.Close()
     End Sub
 End Class

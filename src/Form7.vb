@@ -6,10 +6,7 @@ Public Class Form7
         rs232.iSamplingSYNC = lstSampling.SelectedItem
         rs232.iBAT = Val(txtATT.Text)
         rs232.iPacket = lstPacket.SelectedItem
-        Dim FreeFileNo As Integer = FreeFile()
-        FileOpen(FreeFileNo, "TDSrs232.bin", OpenMode.Random, , , Len(rs232))
-        FilePut(FreeFileNo, rs232, 1)
-        FileClose(FreeFileNo)
+        SaveRs232()
         Me.Close()
     End Sub
 

@@ -12,10 +12,7 @@ Public Class Form8
             rs232.ADC_Offset(i, 0) = DataGridView1.Rows(i).Cells(1).Value
             rs232.ADC_Offset(i, 1) = DataGridView1.Rows(i).Cells(2).Value
         Next
-        Dim FreeFileNo As Integer = FreeFile()
-        FileOpen(FreeFileNo, "TDSrs232.bin", OpenMode.Random, , , Len(rs232))
-        FilePut(FreeFileNo, rs232, 1)
-        FileClose(FreeFileNo)
+        SaveRs232()
         Me.Close()
     End Sub
 End Class

@@ -95,6 +95,16 @@ Module Module1
         Return Meas.M(0, iCh)
     End Function
 
+    ''' <summary>
+    ''' Writes rs232 as record 1 of TDSrs232.bin in the current folder, as frmMath1011.cmdSave does.
+    ''' </summary>
+    Public Sub SaveRs232()
+        Dim FreeFileNo As Integer = FreeFile()
+        FileOpen(FreeFileNo, "TDSrs232.bin", OpenMode.Random, , , Len(rs232))
+        FilePut(FreeFileNo, rs232, 1)
+        FileClose(FreeFileNo)
+    End Sub
+
     Public Sub Mail(ByVal sText As String)
         Try
             Dim smtp As New System.Net.Mail.SmtpClient(Trim(Data.sSMTP), Data.iPort)
