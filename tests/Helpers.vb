@@ -137,7 +137,7 @@ Module Helpers
 
     ''' <summary>
     ''' Runs an action that shows modal dialogs and answers them in turn as a user would: types the
-    ''' next answer into a dialog's text box, if it has one, and presses OK. Returns how many
+    ''' next answer into a dialog's text box, if it has one, and presses OK or Open. Returns how many
     ''' dialogs it answered.
     ''' </summary>
     Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As String) As Integer
@@ -147,13 +147,15 @@ Module Helpers
             Sub()
                 For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
                     Dim controls = All(dialog)
-                    Dim box = controls.OfType(Of TextBox)().FirstOrDefault()
+                    ' The text box of InputBox, or the file name box of the open dialog.
+                    Dim box = controls.FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse
+                        (c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")))
                     If box IsNot Nothing AndAlso iAnswer < answers.Length Then
                         box.Text = answers(iAnswer)
                         iAnswer += 1
                     End If
                     iSeen += 1
-                    controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                    controls.OfType(Of Button)().First(Function(b) b.Text = "OK" OrElse b.Text = "Open").PerformClick()
                 Next
             End Sub
         tmr.Start()

@@ -31,21 +31,65 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Show_ListsNewestFirstUnderDeviceHeader_AndWritesMeas()
+    Public Sub Open_ListsNewestFirstUnderDeviceHeader_WritesMeas_KeepsPath()
         Dim sDir As String = Start()
         Form1.MenuSetupXBee.PerformClick()
         WriteRecords("a.dat", Listed3)
-        Show("a.dat", 3, 3)
+        Answering(Sub() Form1.MenuFileOpen.PerformClick(), IO.Path.Combine(sDir, "a.dat"))
 
+        Assert.Equal("Slip21 " & IO.Path.Combine(sDir, "a.dat"), Form1.Text)
+        Assert.Equal({3, 3}, {wRecordMax, CInt(Form1.txtShow.Text)})
         Assert.StartsWith("Record yy/mm/dd;HH:mm 01Ar 02Ar 03Ar 01Lq 02Lq 1Sn 2Sn 3Sn 01Bt 02Bt 03Bt" & vbCrLf, Form1.txtSlip.Text)
         Dim lines = Rows()
         Assert.Equal({"000003", "000002", "000001"}, lines.Select(Function(l) l.Substring(0, 6)))
         Assert.Contains(" 25.1-50.0-50.0 27.0-50.0 060 000 000 0.90 0.00 0.00", lines(2))
         Assert.Contains(" 28.8-50.0-50.0 30.7-50.0 060 000 000 0.90 0.00 0.00", lines(0))
         Assert.Equal(Form1.txtSlip.Text, IO.File.ReadAllText(IO.Path.Combine(sDir, "Meas.txt")))
+        Restart()
+        Assert.Equal(IO.Path.Combine(sDir, "a.dat"), Data.PathSlip)
+    End Sub
 
+    <Fact>
+    Public Sub Show_ListsFromRecordN_RefusesOthers()
+        Start()
+        Form1.MenuSetupXBee.PerformClick()
+        WriteRecords("a.dat", Listed3)
+        Show("a.dat", 3, 2)
+        Assert.Equal({"000002", "000001"}, Rows().Select(Function(l) l.Substring(0, 6)))
+
+        Form1.txtSlip.Text = ""
         Assert.Equal(1, Answering(Sub() Show("a.dat", 3, 4)))
-        Assert.Equal(3, Rows().Length)
+        Assert.Equal(1, Answering(Sub() Show("a.dat", 3, 0)))
+        Assert.Equal("", Form1.txtSlip.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SetupBasic_SavesSettings_RefusesZero()
+        Start()
+        Form1.MenuSetup.PerformClick()
+        Form1.MenuBasic.PerformClick()
+        Assert.Equal("15000", frmMath1011.txtInterval.Text)
+        frmMath1011.txtInterval.Text = "20000"
+        frmMath1011.cmdSave.PerformClick()
+        Restart()
+        Assert.Equal(20000, Data.Interval)
+        Assert.True(IO.File.Exists("TDSrs232.bin"))
+
+        IO.File.Delete("Slip.bin")
+        Form1.MenuBasic.PerformClick()
+        frmMath1011.txtLength.Text = ""
+        Assert.Equal(1, Answering(Sub() frmMath1011.cmdSave.PerformClick()))
+        Assert.False(IO.File.Exists("Slip.bin"))
+    End Sub
+
+    <Fact>
+    Public Sub AboutAndHelp_ShowTheirContent()
+        Start()
+        Form1.mnuAbout.PerformClick()
+        Assert.True(Form6.Visible)
+        Assert.StartsWith("Ver. " & My.Application.Info.Version.ToString, Form6.lblVer.Text)
+        Form1.MenuHelp.PerformClick()
+        Assert.Contains("Slip21-Limiter.txt", Form9.txtHelp.Text)
     End Sub
 
     <Fact>
