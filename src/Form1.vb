@@ -14,8 +14,8 @@ Public Class Form1
     Const KEISU As Single = 1.1730206E-03
     ''' <summary>
     ''' Holds the latest averaged counts per device row 0-3 and channel 0-3 (AD0-AD2 and battery).
-    ''' MeasZ fills it, SlipBR1 stores it and Alarm1 checks it. The device file allows up to 20
-    ''' entries, while this has four rows.
+    ''' MeasZ fills it, SlipBR1 stores it and Alarm1 checks it. Setup > XBee reads at most four end
+    ''' devices from the device file, one a row.
     ''' </summary>
     Private XBeeMR(3, 3) As Integer '0-15
     Private XBeeM(19, 3) As Single
@@ -715,10 +715,10 @@ Public Class Form1
             End If
         Next id
 
-        ' Meas.txt is overwritten, not appended. Setting IsReadOnly needs Meas.txt to exist
-        ' already in Data.PathMeas; clearing the flag lets the writer open it.
+        ' Meas.txt is overwritten, not appended. Clearing the read-only flag of an existing Meas.txt
+        ' lets the writer open it; a missing one is created by the writer.
         Dim finfo As New FileInfo(Data.PathMeas + "\Meas.txt")
-        finfo.IsReadOnly = False
+        If finfo.Exists Then finfo.IsReadOnly = False
 
         Using swMeas As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Data.PathMeas + "\Meas.txt", False)
             swMeas.Write(sText)
@@ -770,59 +770,59 @@ Public Class Form1
 
             ' iTargetStart is the first of this month at midnight. On any other day the plain rule
             ' applies. On the 1st, subtracting 1 from yyMMdd gives day 00, which no record has, so
-            ' each month has its own branch naming the previous month's last day.
+            ' each month has its own branch naming the previous month's last day as MMdd.
             If iToday <> iTargetStart Then '今月でない＝前日
                 If iRecYYMMDD <= iNowYYMMDD - 2 Or (iRecYYMMDD = iNowYYMMDD - 1 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 201 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 131 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 131 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 401 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 331 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 331 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 501 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 430 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 430 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 601 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 531 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 531 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 701 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 630 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 630 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 801 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 731 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 731 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 901 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 831 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 831 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 1001 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 930 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 930 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 1101 Then 'For no Data Skip
-                If iDateOnly = 1031 Or iRecMin <= iNowMin Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 1031 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
             ElseIf iNowMMDD = 1201 Then 'For no Data Skip
-                If iRecYYMMDD = iNowYYMMDD Or (iRecDD = 1130 And iRecMin <= iNowMin) Then
+                If iRecYYMMDD = iNowYYMMDD Or (iDateOnly = 1130 And iRecMin <= iNowMin) Then
                     sMeas = Microsoft.VisualBasic.Strings.Left(sMeas, i)
                     Exit Do
                 End If
@@ -832,7 +832,6 @@ Public Class Form1
                     Exit Do
                 End If
             End If
-            Exit Do
         Loop
         Try
             Dim sw As New System.IO.StreamWriter(sPath, False)
@@ -1147,14 +1146,13 @@ Public Class Form1
         ReDim SokuteiRu1.M(rs232.iDevice - 1, 3)
 
         Dim finfo As New FileInfo(Data.PathSlip)
-        ' FileName takes its argument ByRef, so after this call Data.PathSlip holds only the bare
-        ' file name. The copy, open, Kill and Rename below resolve it against the current
-        ' directory. finfo was built from the full path one line earlier, so iMax still comes from
-        ' that file.
-        FileName(Data.PathSlip)
+        ' FileName takes its argument ByRef and cuts it to the bare file name, so it gets a copy:
+        ' the copy, open, Kill and Rename below need the full path in Data.PathSlip.
+        Dim sFileS As String = Data.PathSlip
+        FileName(sFileS)
         Dim iSize As Integer = Len(SokuteiRu1)
         Dim iMax As Integer = finfo.Length / iSize
-        msg = InputBox("Input a Rec No to delete" & vbCrLf & CurDir, Data.PathSlip, iMax, 50, 450)
+        msg = InputBox("Input a Rec No to delete" & vbCrLf & CurDir, sFileS, iMax, 50, 450)
         Dim iNo As Integer = Val(msg)
         If iNo > iMax Then
             MsgBox("Too large Rec No " & iNo)
@@ -1183,7 +1181,7 @@ Public Class Form1
         FileClose(2)
         Kill(Data.PathSlip)
         Rename("dummy.ddd", Data.PathSlip)
-        wRecordMax = wRecordMax - 1
+        wRecordMax = iMax - 1
         lblLatest.Text = "Latest: " & vbCrLf & wRecordMax
 
         FileOpen(1, Data.PathSlip, OpenMode.Random, , , iSize)
@@ -1509,6 +1507,7 @@ Public Class Form1
             FileOpen(iFile, Lfilen, OpenMode.Random, OpenAccess.Default, OpenShare.Shared, iSize)
         Catch ex As Exception
             MsgBox(ex.Message + " SlipBR1")
+            Exit Sub
         End Try
         ' An empty file gets record 1; otherwise the record goes after the last one (LOF / size +
         ' 1). ListR1 then lists it and closes the file.
@@ -1556,6 +1555,7 @@ Public Class Form1
                 FileOpen(iFile, Lfilen, OpenMode.Random, OpenAccess.Default, OpenShare.Shared, iSize)
             Catch ex As Exception
                 MsgBox(ex.Message & " SlipBR")
+                Exit Sub
             End Try
             id = LOF(iFile) / iSize
             FileGet(iFile, MeasR1, id)
@@ -1597,6 +1597,7 @@ Public Class Form1
                 FileOpen(iFile, Lfilen, OpenMode.Random, OpenAccess.Default, OpenShare.Shared, iSize)
             Catch ex As Exception
                 MsgBox(ex.Message & " SlipB")
+                Exit Sub
             End Try
             id = LOF(iFile) / iSize
             FileGet(iFile, Meas1, id)
@@ -1623,7 +1624,7 @@ Public Class Form1
 
         Dim sr As StreamReader
         ' The limit file is read twice: once as plain text for txtLimit, then again parsed into
-        ' the grid.
+        ' the grid. When the first read fails, the window is not shown.
         Try
             ' Create an instance of StreamReader to read from a file.
 
@@ -1643,7 +1644,7 @@ Public Class Form1
             ' Let the user know what went wrong.
 
             MsgBox(ex.Message, , "Alarm")
-
+            Exit Sub
         End Try
 
 
@@ -1764,9 +1765,11 @@ Public Class Form1
         Else
             txtSlip.Text = ""
         End If
-        FileName(Dlog.FileName)
+        ' FileName cuts its ByRef argument, so it gets a copy: Dlog.FileName is opened again below.
+        Dim sFileS As String = Dlog.FileName
+        FileName(sFileS)
 
-        aw1 = InputBox("Input new filename to create", , Dlog.FileName)
+        aw1 = InputBox("Input new filename to create", , sFileS)
         If System.IO.File.Exists(aw1) = True Then
             MsgBox("The file " & aw1 & " exists", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -1933,13 +1936,19 @@ Public Class Form1
             ' Each line starts with its type. In E lines, characters 2-9 are the hex serial and
             ' 11-13 a three-digit column code. "E 12345678 110" gives serial &H12345678 and code
             ' 110, which shows Sn and Ar but not Lq. C lines need at least 10 characters. An empty
-            ' line makes Chars(0) throw.
+            ' line is skipped.
+            If line.Length = 0 Then Continue Do
             sChar = line.Chars(0) 'sChar is the first letter ＜E,C＞
             l = line.Length 'l is the length
             Select Case sChar
                 Case "E"c, "e"c
                     If l < 14 Then
                         MsgBox("End device line is short")
+                        Exit Do
+                    End If
+                    ' A record and XBeeMR hold four devices, so reading stops at a fifth.
+                    If iSDL > UBound(XBeeMR) Then
+                        MsgBox("Too many end devices")
                         Exit Do
                     End If
                     iSDL += 1

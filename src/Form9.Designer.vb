@@ -38,7 +38,7 @@ Partial Class Form9
             "Alarm: mail settings and limits, Save, and Reset after an alarm." & vbCrLf & _
             "Correct: the ADC offsets of each device." & vbCrLf & _
             "Chart: draws the recorded temperatures." & vbCrLf & vbCrLf & _
-            "Slip21-Device.txt: a line ""C serial"" for the coordinator and a line ""E serial code"" for each end device: 8 hex digits of the serial, and a code whose hundreds digit shows Sn, tens digit Ar and units digit 1 Lq." & vbCrLf & _
+            "Slip21-Device.txt: a line ""C serial"" for the coordinator and a line ""E serial code"" for each end device, four at most: 8 hex digits of the serial, and a code whose hundreds digit shows Sn, tens digit Ar and units digit 1 Lq." & vbCrLf & _
             "Slip21-Limiter.txt: a row ""No,ArUL,ArLL,LqUL,LqLL"" for each device: its upper and lower limits in degrees."
         '
         'Form9

@@ -4,21 +4,20 @@ Public Class frmMath1011
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        ' The check comes before Data is changed, so a rejected save leaves the settings as they
+        ' were. Val returns 0 for an empty mask, which this check catches.
+        If Val(txtLength.Text) = 0 Or Data.Lines = 0 Or _
+        Val(txtInterval.Text) = 0 Or Data.R = 0.0 _
+         Then
+            MsgBox("Illegal Zero", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Data.PathMeas = Trim(txtPathDat.Text)
         Data.PathLog = Trim(txtPathDat.Text)
 
         Data.Header = Trim(txtHtm.Text)
         Data.Length = Val(txtLength.Text)
         Data.Interval = Val(txtInterval.Text)
-        ' Length and Interval are already stored in Data before this check, so a rejected save
-        ' leaves them changed in memory and skips only the file writes. Val returns 0 for an empty
-        ' mask, which this check catches.
-        If Data.Length = 0 Or Data.Lines = 0 Or _
-        Data.Interval = 0 Or Data.R = 0.0 _
-         Then
-            MsgBox("Illegal Zero", MsgBoxStyle.Critical)
-            Exit Sub
-        End If
 
         Dim i As Integer
         For i = 0 To 3 Step 1

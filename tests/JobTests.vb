@@ -35,6 +35,7 @@ Public Class JobTests
         Dim sDir As String = Start()
         Form1.MenuSetupXBee.PerformClick()
         WriteRecords("a.dat", Listed3)
+        IO.File.Delete("Meas.txt")
         Answering(Sub() Form1.MenuFileOpen.PerformClick(), IO.Path.Combine(sDir, "a.dat"))
 
         Assert.Equal("Slip21 " & IO.Path.Combine(sDir, "a.dat"), Form1.Text)
@@ -65,7 +66,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub SetupBasic_SavesSettings_RefusesZero()
-        Start()
+        Dim sDir As String = Start()
         Form1.MenuSetup.PerformClick()
         Form1.MenuBasic.PerformClick()
         Assert.Equal("15000", frmMath1011.txtInterval.Text)
@@ -78,8 +79,12 @@ Public Class JobTests
         IO.File.Delete("Slip.bin")
         Form1.MenuBasic.PerformClick()
         frmMath1011.txtLength.Text = ""
+        frmMath1011.txtInterval.Text = "30000"
+        frmMath1011.txtPathDat.Text = "elsewhere"
         Assert.Equal(1, Answering(Sub() frmMath1011.cmdSave.PerformClick()))
         Assert.False(IO.File.Exists("Slip.bin"))
+        frmMath1011.cmdCancel.PerformClick()
+        Assert.Equal({"1000", "20000", sDir}, {CStr(Data.Length), CStr(Data.Interval), Data.PathMeas})
     End Sub
 
     <Fact>
@@ -106,6 +111,13 @@ Public Class JobTests
         Assert.Equal(2, lines.Length)
         Assert.Contains(" 28.8-50.0", lines(0))
         Assert.Contains(" 25.1-50.0", lines(1))
+
+        ' Right after a start, before any listing, Delete relists from the file's own last record.
+        WriteRecords("b.dat", Listed3)
+        Data.PathSlip = "b.dat"
+        wRecordMax = 0
+        Answering(Sub() Form1.MenuDelete.PerformClick(), "3")
+        Assert.Equal({"000002", "000001"}, Rows().Select(Function(l) l.Substring(0, 6)))
     End Sub
 
     <Fact>
@@ -146,6 +158,16 @@ Public Class JobTests
         IO.File.WriteAllText("Slip21-Device.txt", "E 40E12345 111" & vbCrLf & "E 40E1234" & vbCrLf & "E 40E12347 110" & vbCrLf)
         Assert.Equal(1, Answering(Sub() Form1.MenuSetupXBee.PerformClick()))
         Assert.Equal(1, rs232.iDevice)
+
+        Form7.Close()
+        IO.File.WriteAllText("Slip21-Device.txt", "E 40E12345 111" & vbCrLf & vbCrLf & "E 40E12346 111" & vbCrLf & vbCrLf)
+        Form1.MenuSetupXBee.PerformClick()
+        Assert.Equal(2, rs232.iDevice)
+
+        Form7.Close()
+        IO.File.WriteAllText("Slip21-Device.txt", String.Concat(Enumerable.Range(1, 5).Select(Function(n) "E 40E1234" & n & " 111" & vbCrLf)))
+        Assert.Equal(1, Answering(Sub() Form1.MenuSetupXBee.PerformClick()))
+        Assert.Equal(4, rs232.iDevice)
     End Sub
 
     <Fact>
@@ -165,6 +187,12 @@ Public Class JobTests
         Assert.Contains(" SL:40E12345 AD0:0.601V, AD1:0.770V, AD2:0.788V, AD3:2.757V", Form2.txtZigR.Text)
         Assert.Equal("Received Binary E1", Form2.lblReceived.Text)
         Assert.True(Form3.tmrGraph.Enabled)
+
+        ' The data file's folder is gone when the next record is due: a message, and no record.
+        OldBee = Date.MinValue
+        Data.PathSlip = "gone/a.dat"
+        Assert.Equal(1, Answering(Sub() Receive(Frame("40E12345", &H1FF, &H280, &H290, &H300), Frame("40E12345", &H201, &H2A0, &H2B0, &H300))))
+        Assert.False(IO.Directory.Exists("gone"))
     End Sub
 
     <Fact>
@@ -228,6 +256,9 @@ Public Class JobTests
         Receive(Frame("40E12346", &H1FF, &H280, &H290, &H300))
         Assert.Contains("Alarm LL Device:2 Lq 26.9", Form2.txtZigR.Text)
         Assert.True(WaitFor(Function() Mails("Alarm LL Device:2 Lq") > 0, 10))
+
+        IO.File.Delete("Slip21-Limiter.txt")
+        Assert.Equal(1, Answering(Sub() Form1.MenuAlarm.PerformClick()))
     End Sub
 
     <Fact>
