@@ -1734,7 +1734,7 @@ Public Class Form1
         Close()
 
     End Sub
-    Private Sub TransformToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransformToolStripMenuItem.Click
+    Private Sub TransformToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransformToolStripMenuItem.Click
         Dim Meas11 As New SOKUTEI
         ReDim Meas11.M(3, 3)
         Dim SokuteiRu1 As New SOKUTEI_R
@@ -1885,7 +1885,7 @@ Public Class Form1
         frmMath1011.Show(Me)
     End Sub
 
-    Private Sub MenuXBee1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSetupXBee.Click
+    Private Sub MenuSetupXBee_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSetupXBee.Click
 
         Dim sChar As Char
 
