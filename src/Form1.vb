@@ -1317,7 +1317,7 @@ Public Class Form1
         Dim i As Integer
         Dim dZigA As New System.TimeSpan(0, 1, 0) 'sampling 4 min
         Dim ZigSum0, ZigSum1, ZigSum2, ZigSum3 As Integer
-        Dim iNowAD0 As Integer, iSerial As Integer, iSL As Integer
+        Dim iMaxAD0 As Integer, iMinAD0 As Integer, iSL As Integer
         readSt = Form2.txtZig.Text 'Zigbee
         iLen = Microsoft.VisualBasic.Len(readSt)
         sLabel = ""
@@ -1340,9 +1340,9 @@ Public Class Form1
             ' The four values start 15, 21, 27 and 33 characters after the match. Each spans 6
             ' characters, which is two bytes. For example, "01 FF " becomes "01FF", which is 511.
             iAD0 = AD(readSt, iPosAD, 15)
-            If iCount = 0 Then iSerial = iAD0
-            If iAD0 < iSerial Then iSerial = iAD0
-            If iAD0 > iNowAD0 Then iNowAD0 = iAD0
+            If iCount = 0 Then iMinAD0 = iAD0
+            If iAD0 < iMinAD0 Then iMinAD0 = iAD0
+            If iAD0 > iMaxAD0 Then iMaxAD0 = iAD0
             ZigSum0 = ZigSum0 + iAD0 'AD0 3*6 = 18
             iAD1 = AD(readSt, iPosAD, 21)
             ZigSum1 = ZigSum1 + iAD1 'AD1
@@ -1476,10 +1476,10 @@ Public Class Form1
         Dim ad01 As Integer = Convert.ToInt32(readST, 16)
         Return ad01
     End Function
-    Public Function ADf(ByVal iSum3 As Integer, ByVal iPacket As Integer)
+    Public Function ADf(ByVal iSum As Integer, ByVal iPacket As Integer)
         Dim fx As Single
         'Gain(0-3) <=> Gain(1-4) measurement
-        fx = (iSum3 / (iPacket)) * 0.0011730205733329058R
+        fx = (iSum / (iPacket)) * 0.0011730205733329058R
         Return fx
     End Function
     Private Sub MenuXBeeSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -1739,7 +1739,7 @@ Public Class Form1
         ReDim Meas11.M(3, 3)
         Dim SokuteiRu1 As New SOKUTEI_R
         ReDim SokuteiRu1.M(3, 3)		'maximun	3
-        Dim i As Integer, iSize As Integer, l23 As Integer
+        Dim i As Integer, iSize As Integer, iSizeR As Integer
         Dim response As MsgBoxResult = MsgBox("M(2,3)? or Date? rs232.iDevice=" & Str(rs232.iDevice) & vbCrLf & "For another number click 'Cancel', and select XBeeSetup menu", _
                                               MsgBoxStyle.OkCancel Or MsgBoxStyle.Information)
         If response = MsgBoxResult.Cancel Then
@@ -1753,11 +1753,11 @@ Public Class Form1
         Dlog.ShowDialog()
         If Dlog.FileName = "" Then Exit Sub
         Dim iFile1 As Integer = FreeFile()
-        Dim aw1 As String
+        Dim sNewFile As String
         If FileLen(Dlog.FileName) > 0 Then
-            l23 = Len(SokuteiRu1)
-            FileOpen(iFile1, Dlog.FileName, OpenMode.Random, OpenAccess.Read, OpenShare.Default, l23)
-            wRecordMax = LOF(iFile1) / l23
+            iSizeR = Len(SokuteiRu1)
+            FileOpen(iFile1, Dlog.FileName, OpenMode.Random, OpenAccess.Read, OpenShare.Default, iSizeR)
+            wRecordMax = LOF(iFile1) / iSizeR
             FileGet(iFile1, SokuteiRu1, wRecordMax)
             txtShow.Text = wRecordMax.ToString
             lblLatest.Text = "Latest: " & vbCrLf & wRecordMax
@@ -1769,14 +1769,14 @@ Public Class Form1
         Dim sFileS As String = Dlog.FileName
         FileName(sFileS)
 
-        aw1 = InputBox("Input new filename to create", , sFileS)
-        If System.IO.File.Exists(aw1) = True Then
-            MsgBox("The file " & aw1 & " exists", MsgBoxStyle.Exclamation)
+        sNewFile = InputBox("Input new filename to create", , sFileS)
+        If System.IO.File.Exists(sNewFile) = True Then
+            MsgBox("The file " & sNewFile & " exists", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Try
             Dim sw As New System.IO.StreamWriter( _
-                 aw1, _
+                 sNewFile, _
                  False, _
                  System.Text.Encoding.Default)
             sw.Write("test")
@@ -1790,14 +1790,14 @@ Public Class Form1
 
         iFile1 = FreeFile()
 
-        FileOpen(iFile1, Dlog.FileName, OpenMode.Random, OpenAccess.Read, OpenShare.Shared, l23)
+        FileOpen(iFile1, Dlog.FileName, OpenMode.Random, OpenAccess.Read, OpenShare.Shared, iSizeR)
         FileGet(iFile1, SokuteiRu1, wRecordMax)
         Dim iFile11 As Integer = FreeFile
         Dim Meas1 As New SOKUTEI_R1
         ReDim Meas1.M(rs232.iDevice - 1, 3)
 
         iSize = Len(Meas1)
-        FileOpen(iFile11, aw1, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.Shared, iSize)
+        FileOpen(iFile11, sNewFile, OpenMode.Random, OpenAccess.ReadWrite, OpenShare.Shared, iSize)
 
         ' Converts each SOKUTEI_R record to the SOKUTEI_R1 layout, copying iDate and the first
         ' rs232.iDevice device rows. The target name must not exist yet.
@@ -1817,7 +1817,7 @@ Public Class Form1
         lblLatest.Text = "Latest: " & vbCrLf & wRecordMax
         slblIdate.Text = "Old date: " & Str(SokuteiRu1.iDate)
 
-        Text = Text + " " + aw1
+        Text = Text + " " + sNewFile
     End Sub
 
     Private Sub MenuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuHelp.Click
@@ -1923,8 +1923,8 @@ Public Class Form1
         Dim srDevice As New StreamReader("Slip21-Device.txt")
         Dim sbDevice As New System.Text.StringBuilder
         Dim l As Integer
-        Dim iP As Integer
-        Dim iL As String
+        Dim iCode As Integer
+        Dim sSerial As String
         ' Resets the table to 20 devices by 2 fields, dropping earlier entries.
         rs232.iSDL = New Integer(19, 1) {}
         Dim iSDL As Integer = 0
@@ -1952,11 +1952,11 @@ Public Class Form1
                         Exit Do
                     End If
                     iSDL += 1
-                    iP = Integer.Parse(line.Substring(11, 3))
-                    iL = line.Substring(2, 8)
-                    rs232.iSDL(iSDL - 1, 0) = Convert.ToInt32(iL, 16)
-                    rs232.iSDL(iSDL - 1, 1) = iP
-                    Form7.lstEndSNL.Items.Add(iSDL.ToString + " " + iL + " " + iP.ToString)
+                    iCode = Integer.Parse(line.Substring(11, 3))
+                    sSerial = line.Substring(2, 8)
+                    rs232.iSDL(iSDL - 1, 0) = Convert.ToInt32(sSerial, 16)
+                    rs232.iSDL(iSDL - 1, 1) = iCode
+                    Form7.lstEndSNL.Items.Add(iSDL.ToString + " " + sSerial + " " + iCode.ToString)
                 Case "C"c, "c"c
                     If l < 10 Then
                         MsgBox("Coordinator line is short")
