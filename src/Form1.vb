@@ -110,7 +110,6 @@ Public Class Form1
         End If
 
         ' **** TDSrs232.bin *****
-        Dim hr As Integer
         If Microsoft.VisualBasic.Len(Dir$("TDSrs232.bin")) <> 0 Then 'TDSrs232.bin exists
             Try
                 ' Uses fixed file number 11. FileClose comes after the Try, so the file is
@@ -129,7 +128,6 @@ Public Class Form1
             rs232.sDelimiter = Trim(rs232.sDelimiter)
             rs232.sFlow = Trim(rs232.sFlow)
             rs232.sComZ = Trim(rs232.sComZ)
-            hr = rs232.iDevice
 
         Else 'TDSrs232.bin doesn't exit
             rs232.sCom = "COM1"
@@ -257,8 +255,8 @@ Public Class Form1
 
         sText.Append("" & Format(iRecord, "000000"))
 
-        Dim Stemp As Single, slabel As String = sDateTime(MeasR1.iDate)
-        sText.Append(" " & slabel)
+        Dim Stemp As Single
+        sText.Append(" " & sDateTime(MeasR1.iDate))
 
         Dim fM As Single
         For id = 0 To iDevice - 1
@@ -645,7 +643,7 @@ Public Class Form1
 
         Dim sb As New StringBuilder
         Dim iDay As Integer
-        Dim MeasR1 As New SOKUTEI_R1, sdati As String
+        Dim MeasR1 As New SOKUTEI_R1
         Dim sText As New System.Text.StringBuilder
         ReDim MeasR1.M(iDevice - 1, 3)
 
@@ -653,7 +651,6 @@ Public Class Form1
         sText.Append(sb)
 
         FileGet(iFile, MeasR1, RecMax)
-        sdati = sDateTime(MeasR1.iDate)
         ' Same rounding as sDateTime: for 1701311530 this gives iY1 170131, iMin 1530, iMD 131 and
         ' iDay1 31.
         Dim iY1 As Integer = MeasR1.iDate / 10000 '20170131
@@ -670,7 +667,6 @@ Public Class Form1
                 Exit For
             End If
             FileGet(iFile, MeasR1, i)
-            sdati = sDateTime(MeasR1.iDate)
             iY1 = MeasR1.iDate / 10000 '20170131--'
             iHM = MeasR1.iDate Mod 10000 '時分
             iMD = iY1 Mod 10000 '131'----
@@ -938,9 +934,7 @@ Public Class Form1
     ''' two year digits. For example, 1701311530 gives "01311530", matching the mmddhhmm header.
     ''' </summary>
     Private Function EliminateYear(ByVal iDate As Integer)
-        Dim result As String = Str(iDate)
-        result = Mid(result, 4)
-        Return result
+        Return Mid(Str(iDate), 4)
     End Function
 
     Private ckM As New Collections.Generic.List(Of CheckBox)
@@ -1283,7 +1277,7 @@ Public Class Form1
         ' for the next group.
         If rowsCount = rs232.iPacket Then
 
-            Form2.txtZig.Text = DirectCast(textBuff2.ToString, String) 'テキストボックスに表示
+            Form2.txtZig.Text = textBuff2.ToString 'テキストボックスに表示
             Form2.txtZig.SelectionStart = Form2.txtZig.Text.Length '最新の位置にカーソルを移動
             Form2.txtZig.Focus() '必要無し
             Form2.txtZig.ScrollToCaret() '現在のキャレット位置までスクロール
@@ -1473,8 +1467,7 @@ Public Class Form1
         Dim readST As String = Mid(sStream, iPos + Offset, 6)
         readST = Replace(readST, " ", "")
 
-        Dim ad01 As Integer = Convert.ToInt32(readST, 16)
-        Return ad01
+        Return Convert.ToInt32(readST, 16)
     End Function
     Public Function ADf(ByVal iSum As Integer, ByVal iPacket As Integer)
         Dim fx As Single
@@ -1739,7 +1732,7 @@ Public Class Form1
         ReDim Meas11.M(3, 3)
         Dim SokuteiRu1 As New SOKUTEI_R
         ReDim SokuteiRu1.M(3, 3)		'maximun	3
-        Dim i As Integer, iSize As Integer, iSizeR As Integer
+        Dim iSize As Integer, iSizeR As Integer
         Dim response As MsgBoxResult = MsgBox("M(2,3)? or Date? rs232.iDevice=" & Str(rs232.iDevice) & vbCrLf & "For another number click 'Cancel', and select XBeeSetup menu", _
                                               MsgBoxStyle.OkCancel Or MsgBoxStyle.Information)
         If response = MsgBoxResult.Cancel Then

@@ -31,13 +31,11 @@ Public Class frmMath1011
         Form1.txtSlip.MaxLength = Data.Length * 1024
         'Number box char limit
         i = cklstTemp.SelectedIndex            'Array box Index
-        Dim tmpOffset As Integer
         ' SelectedIndex is -1 when no sensor is selected, and then no offset is stored.
         If i <= 4 And i >= 0 Then
             ' lblOffset holds either the stored offset of the selected sensor or the last value
             ' applied with cmdOffset.
-            tmpOffset = CInt(Trim(lblOffset.Text))
-            Data.Offset(i) = tmpOffset
+            Data.Offset(i) = CInt(Trim(lblOffset.Text))
         End If
         '--------Writing new environment to the existing file----------
         Dim FreeFileNo As Integer = FreeFile()
